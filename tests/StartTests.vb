@@ -15,9 +15,10 @@ Public Class StartTests
                                   Catch ex As Exception
                                       failure = ex
                                   End Try
-                                  App.Forms.Validacion.Close()
+                                  Application.OpenForms(0).Close()
                               End Sub
         once.Start()
+        If Directory.Exists("C:/Trabajadores") Then Directory.Delete("C:/Trabajadores", True)
         App.MyApplication.Main(New String() {})
 
         Assert.IsNull(failure)
