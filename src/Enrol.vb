@@ -8,7 +8,7 @@ Public Class Enrol
     ''' These fields are evaluated once, when the form is created, so they hold the time the form
     ''' opened and not the time of saving.
     ''' </summary>
-    Dim fechaori = Date.Now.ToString("yyyy/MM/dd")
+    Dim fechaori = Date.Now.ToString("yyyy'/'MM'/'dd")
     Dim fechasp = fechaori.split("/")
     Dim fano = fechasp(0)
     Dim fmes = fechasp(1)
@@ -41,7 +41,11 @@ Public Class Enrol
     End Sub
 
     Private Sub core_onImage(source As Object, ie As ImageEventArgs)
-        Control.CheckForIllegalCrossThreadCalls = False
+        ' The library may raise the event on its own thread; the handler then runs on the form's.
+        If InvokeRequired Then
+            Invoke(New Action(Of Object, ImageEventArgs)(AddressOf core_onImage), source, ie)
+            Return
+        End If
 
         Try
             imagenHuella = ie.RawImage
@@ -160,8 +164,8 @@ Public Class Enrol
 
     Private Sub Enrol_FormClosing(ByVal sender As Object, _
     ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Capture is finalized unless both boxes are empty.
-        If h1.Image Is Nothing And h2.Image Is Nothing Then
+        ' Capture is finalized once it was started.
+        If button2.Enabled Then
             Exit Sub
         End If
         core.CaptureFinalize()
@@ -182,9 +186,12 @@ Public Class Enrol
         cmd.Parameters.Add(New MySqlParameter(nombreParametro, parametro))
         cmd.Parameters.Add(New MySqlParameter(para2, obpara2))
         cn.Open()
-        Dim afectadas As Integer = cmd.ExecuteNonQuery
-        cn.Close()
-        Return afectadas
+        Try
+            Dim afectadas As Integer = cmd.ExecuteNonQuery
+            Return afectadas
+        Finally
+            cn.Close()
+        End Try
     End Function
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         ' Only an empty box is refused, so text made of spaces passes.
@@ -202,9 +209,9 @@ Public Class Enrol
         End If
         ' If either print is missing, nothing is saved and no message is shown.
         If h1.Image IsNot Nothing And h2.Image IsNot Nothing Then
-            Dim hu1 = "C://Trabajadores/" & numid.Text & "I.jpg"
+            Dim hu1 = "C://Trabajadores/" & numid.Text & "D.jpg"
             h1.Image.Save(hu1)
-            Dim hu = "C://Trabajadores/" & numid.Text & "D.jpg"
+            Dim hu = "C://Trabajadores/" & numid.Text & "I.jpg"
             h2.Image.Save(hu)
 
 

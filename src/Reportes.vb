@@ -6,7 +6,7 @@ Public Class Reportes
 
     Private Sub MonthCalendar1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles calf1.DateSelected
         calf1.Visible = False
-        f1.Text = calf1.SelectionRange.Start.Date
+        f1.Text = calf1.SelectionRange.Start.Date.ToString("dd'/'MM'/'yyyy")
 
     End Sub
 
@@ -28,7 +28,7 @@ Public Class Reportes
 
     Private Sub calf2_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles calf2.DateSelected
         calf2.Visible = False
-        f2.Text = calf2.SelectionRange.Start.Date
+        f2.Text = calf2.SelectionRange.Start.Date.ToString("dd'/'MM'/'yyyy")
 
     End Sub
 
@@ -53,20 +53,19 @@ Public Class Reportes
                 My.Computer.FileSystem.CreateDirectory("C://Trabajadores//Reportes")
             End If
             Dim hoy As String
-            hoy = Date.Today
+            hoy = Date.Today.ToString("dd'/'MM'/'yyyy")
             ' The date is rebuilt as year, month and day with no separators, giving yyyyMMdd.
             ' Reports made on the same day get the same file name.
             Dim da() As String = hoy.Split("/")
             Dim da3 As String = da(2) + "" + da(1) + "" + da(0)
             Dim tiem As String
-            tiem = TimeOfDay
+            tiem = TimeOfDay.ToString("H':'mm':'ss")
             Dim tie() As String = tiem.Split(":")
             Dim tie1() As String = tie(2).Split(" ")
             Dim ties As String = tie(0) + "" + tie(1) + "" + tie(0)
             Dim arc As String = "Reporte" + da3
             ' The text from the calendar is split on "/" and read as day/month/year. It is rebuilt
-            ' as year-month-day for MySQL, so dd/MM/yyyy becomes yyyy-MM-dd. Any other culture
-            ' date order breaks this.
+            ' as year-month-day for MySQL, so dd/MM/yyyy becomes yyyy-MM-dd.
             Dim fecha() As String = f1.Text.Split("/")
             Dim f3 As String = fecha(2) + "-" + fecha(1) + "-" + fecha(0)
             Dim fecha2() As String = f2.Text.Split("/")
@@ -143,6 +142,7 @@ Public Class Reportes
                     comado1 = New MySqlCommand(sql1, sqlcon2)
                     comado1.Parameters.AddWithValue("@id", ID)
                     Dim readaer1 As IDataReader = comado1.ExecuteReader()
+                    nom = ""
                     If readaer1.Read Then
 
                         nom = readaer1.GetValue(2)
@@ -178,7 +178,7 @@ Public Class Reportes
             Catch ex As Exception
 
                 MessageBox.Show(ex.Message)
-
+                Exit Sub
             End Try
             MsgBox("Archivo generado")
             Me.Close()

@@ -3,9 +3,9 @@ Public Class sin_huella
     Dim fechaori, fechasp, fano, fmes, fdia, fechaf, hora
 
     Public Sub New()
-        ' The date is taken once, when the form is created, so every record from this window uses
-        ' that day even if the button is pressed after midnight.
-        fechaori = DateTime.Now.ToString("yyyy/MM/dd")
+        ' The date is taken when the form is created and again at each press, so every record
+        ' uses the day it is made. The quoted "/" stays a slash in every culture.
+        fechaori = DateTime.Now.ToString("yyyy'/'MM'/'dd")
         fechasp = fechaori.split("/")
         fano = fechasp(0)
         fmes = fechasp(1)
@@ -30,6 +30,7 @@ Public Class sin_huella
             id = lecs1.Item("id")
             Nom = lecs1.Item("nombre")
             Dim horaact As Date = Date.Now
+            fechaf = horaact.ToString("yyyy-MM-dd")
             If id = "10000001" Or id = "10000002" Then
                 co2.Open()
                 ' This finds an open record for today, one where the entry or exit time is still
@@ -84,5 +85,6 @@ Public Class sin_huella
         Else
             MsgBox("No se encontro ID")
         End If
+        co1.Close()
     End Sub
 End Class

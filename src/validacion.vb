@@ -16,11 +16,11 @@ Public Class Validacion
     Dim des As New TripleDESCryptoServiceProvider
     Dim hashmd5 As New MD5CryptoServiceProvider
     ''' <summary>
-    ''' Computed once when the form is created, so every row is keyed to that day for as long as the
-    ''' form stays open. The "/" in the format is the culture's date separator, and the Split below
-    ''' expects it to be "/".
+    ''' Computed when the form is created; fechaf is set again at each matched scan, so every row is
+    ''' keyed to the day of its scan. The "/" is quoted, so it stays a slash whatever the culture's
+    ''' date separator is, as the Split below expects.
     ''' </summary>
-    Dim fechaori = DateTime.Now.ToString("yyyy/MM/dd")
+    Dim fechaori = DateTime.Now.ToString("yyyy'/'MM'/'dd")
     Dim fechasp = fechaori.split("/")
     Dim fano = fechasp(0)
     Dim fmes = fechasp(1)
@@ -70,9 +70,11 @@ Public Class Validacion
 
     Private Sub core_onImage(ByVal source As Object, ByVal ie As ImageEventArgs)
 
-        ' Lets this handler set h1 and button2 directly even if the SDK raises the event on
-        ' another thread.
-        Me.CheckForIllegalCrossThreadCalls = False
+        ' The SDK may raise the event on its own thread; the handler then runs on the form's thread.
+        If InvokeRequired Then
+            Invoke(New Action(Of Object, ImageEventArgs)(AddressOf core_onImage), source, ie)
+            Exit Sub
+        End If
 
         Try
             imagenHuella = ie.RawImage
@@ -131,6 +133,7 @@ Public Class Validacion
                     Dim nombre As String
                     id = registros.Item("id")
                     nombre = registros.Item("nombre")
+                    fechaf = Date.Now.ToString("yyyy-MM-dd")
                     ' Stored as Date.Now converted to text in the current culture, not as a
                     ' time-only value.
                     fechah1 = Date.Now

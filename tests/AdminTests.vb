@@ -24,12 +24,13 @@ Public Class AdminTests
         Raise(calendar, "OnDateSelected", New DateRangeEventArgs(day, day))
     End Sub
 
-    <Test>
+    <Test, SetCulture("de-DE")>
     Public Sub DetalladoWritesTheRowsBetweenTheTwoDates()
         Sql("INSERT INTO enrol (id,h1,h2,nombre,cargo) VALUES ('20000001','a','b','Ana Perez','Portera')")
         For Each day In {"2026-01-09", "2026-01-10", "2026-01-20", "2026-01-21"}
             Sql("INSERT INTO movimientos VALUES ('',@0,'20000001','e' ,'sa','ea','s')", day)
         Next
+        Sql("INSERT INTO movimientos VALUES ('','2026-01-15','20000009','e' ,'','','')")
         App.Forms.Form1.Show()
         App.Forms.Form1.ReportesToolStripMenuItem.PerformClick()
         Dim reportes = App.Forms.Reportes
@@ -40,6 +41,12 @@ Public Class AdminTests
         Pick(reportes.calf1, New Date(2026, 1, 10))
         Click(reportes, "Button3")
         Pick(reportes.calf2, New Date(2026, 1, 20))
+        App.Settings.ConecctionString = "server=127.0.0.1;port=1"
+        Click(reportes, "Button1")
+        Assert.AreNotEqual("Archivo generado", Messages.Last())
+        Assert.IsFalse(reportes.IsDisposed)
+
+        App.Settings.ConecctionString = Db
         Click(reportes, "Button1")
         Assert.AreEqual("Archivo generado", Messages.Last())
 
@@ -48,7 +55,7 @@ Public Class AdminTests
             Assert.AreEqual("Reporte generado el " & Date.Today.ToString("yyyyMMdd"), sheet.Cell("A1").GetString())
             Assert.AreEqual("Hora Salida", sheet.Cell("G2").GetString())
             Dim rows = sheet.RowsUsed().Skip(2).Select(Function(r) r.Cell(1).GetDateTime().ToString("yyyy-MM-dd,") & String.Join(",", r.Cells(2, 7).Select(Function(c) c.GetString()))).ToArray()
-            Assert.AreEqual({"2026-01-10,20000001,Ana Perez,e,sa,ea,s", "2026-01-20,20000001,Ana Perez,e,sa,ea,s"}, rows)
+            Assert.AreEqual({"2026-01-10,20000001,Ana Perez,e,sa,ea,s", "2026-01-20,20000001,Ana Perez,e,sa,ea,s", "2026-01-15,20000009,,e,,,"}, rows)
         End Using
     End Sub
 End Class

@@ -6,8 +6,10 @@ Public Class EnrolTests
         EnrolWorker("20000001", 1, 2)
 
         Assert.AreEqual("Ana Perez", Sql("SELECT nombre FROM enrol WHERE id=@0 AND length(h1)>0 AND h1<>h2", "20000001"))
-        Assert.IsTrue(File.Exists("C:/Trabajadores/20000001I.jpg"))
-        Assert.IsTrue(File.Exists("C:/Trabajadores/20000001D.jpg"))
+        Using right As New Bitmap("C:/Trabajadores/20000001D.jpg"), left As New Bitmap("C:/Trabajadores/20000001I.jpg")
+            Assert.Less(right.GetPixel(45, 80).R, 128)
+            Assert.Less(left.GetPixel(75, 80).R, 128)
+        End Using
         Assert.IsFalse(Application.OpenForms.OfType(Of Ingreso_F.Enrol)().Any())
     End Sub
 

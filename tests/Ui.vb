@@ -71,6 +71,13 @@ Public MustInherit Class FormsTest
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Sets the day a form keeps, as if it had stayed open since that day.
+    ''' </summary>
+    Protected Sub OpenedOn(ByVal form As Form, ByVal day As String)
+        form.GetType().GetField("fechaf", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(form, day)
+    End Sub
+
     Protected Function Sql(ByVal text As String, ParamArray values() As Object) As Object
         Using cn As New MySqlConnection(Db)
             cn.Open()

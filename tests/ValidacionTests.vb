@@ -14,6 +14,7 @@ Public Class ValidacionTests
     Public Sub EachScanFillsTheNextStepOfTodaysRow()
         EnrolWorker("20000001", 1, 2)
         App.Forms.Validacion.Show()
+        OpenedOn(App.Forms.Validacion, "2026-01-01")
 
         StringAssert.StartsWith("Bienvenido(a) : 20000001 Ana Perez", Scan(1))
         StringAssert.StartsWith("Hora Salida a Almuerzo : 20000001", Scan(2))
@@ -23,7 +24,7 @@ Public Class ValidacionTests
         Assert.AreEqual(1L, Sql("SELECT count(*) FROM movimientos WHERE id='20000001' AND fecha=curdate() AND horae<>'' AND horasalal<>'' AND horaenal<>'' AND horas<>''"))
     End Sub
 
-    <Test>
+    <Test, SetCulture("de-DE")>
     Public Sub AFingerOfNobodyEnrolledIsNotMatched()
         EnrolWorker("20000001", 1, 2)
         App.Forms.Validacion.Show()
