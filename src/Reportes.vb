@@ -4,7 +4,7 @@ Imports System
 Public Class Reportes
 
 
-    Private Sub MonthCalendar1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles calf1.DateSelected
+    Private Sub calf1_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles calf1.DateSelected
         calf1.Visible = False
         f1.Text = calf1.SelectionRange.Start.Date.ToString("dd'/'MM'/'yyyy")
 
@@ -21,7 +21,7 @@ Public Class Reportes
     ''' <summary>
     ''' Clicking the form background hides both calendars.
     ''' </summary>
-    Private Sub archivos_planos1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
+    Private Sub Reportes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
         calf1.Visible = False
         calf2.Visible = False
     End Sub
@@ -112,9 +112,9 @@ Public Class Reportes
 
                 Dim hora_e As String = ""
                 Dim fech As String = ""
-                Dim ho_a As String = ""
                 Dim hora_s As String = ""
-                Dim hora_sa As String = ""
+                Dim hora_salal As String = ""
+                Dim hora_enal As String = ""
                 Dim reader As IDataReader
                 ' BETWEEN includes both the start date and the end date.
                 Dim sql As String = "Select * FROM movimientos WHERE fecha between @fini and @ffin"
@@ -130,22 +130,22 @@ Public Class Reportes
                     ID = reader.GetValue(2)
                     fech = reader.GetValue(1)
                     hora_e = reader.GetValue(3)
-                    ho_a = reader.GetValue(6)
-                    hora_s = reader.GetValue(4)
-                    hora_sa = reader.GetValue(5)
-                    Dim comado1 As MySqlCommand
+                    hora_s = reader.GetValue(6)
+                    hora_salal = reader.GetValue(4)
+                    hora_enal = reader.GetValue(5)
+                    Dim comando1 As MySqlCommand
                     ' sqlcon2 is opened and closed once per movement row. Closing it also ends
-                    ' readaer1 before the next row.
+                    ' reader1 before the next row.
                     sqlcon2.Open()
                     Dim sql1 As String
                     sql1 = "Select * FROM enrol WHERE id=@id"
-                    comado1 = New MySqlCommand(sql1, sqlcon2)
-                    comado1.Parameters.AddWithValue("@id", ID)
-                    Dim readaer1 As IDataReader = comado1.ExecuteReader()
+                    comando1 = New MySqlCommand(sql1, sqlcon2)
+                    comando1.Parameters.AddWithValue("@id", ID)
+                    Dim reader1 As IDataReader = comando1.ExecuteReader()
                     nom = ""
-                    If readaer1.Read Then
+                    If reader1.Read Then
 
-                        nom = readaer1.GetValue(2)
+                        nom = reader1.GetValue(2)
                     End If
                     sqlcon2.Close()
                     rango = ta.Range("A" + CStr(con))
@@ -156,14 +156,13 @@ Public Class Reportes
                     rango.Value = nom
                     rango = ta.Range("D" + CStr(con))
                     rango.Value = hora_e
-                    ' Column E takes field 4, F takes field 5 and G takes field 6. This is the
-                    ' order that was read into hora_s, hora_sa and ho_a.
+                    ' Column E takes field 4 (horasalal), F field 5 (horaenal) and G field 6 (horas).
                     rango = ta.Range("E" + CStr(con))
-                    rango.Value = hora_s
+                    rango.Value = hora_salal
                     rango = ta.Range("F" + CStr(con))
-                    rango.Value = hora_sa
+                    rango.Value = hora_enal
                     rango = ta.Range("G" + CStr(con))
-                    rango.Value = ho_a
+                    rango.Value = hora_s
 
                     con += 1
 
