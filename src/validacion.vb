@@ -79,16 +79,16 @@ Public Class Validacion
         Try
             imagenHuella = ie.RawImage
             core.Extract(imagenHuella, templateHuella)
-            ' Quality 0 is discarded and quality 1 is only displayed; only quality 2 goes on to
-            ' identification.
+            ' A fake template is discarded and a bad one is only displayed; only a good one goes on
+            ' to identification.
             Select Case (templateHuella.Quality)
-                Case 0
+                Case FingerprintTemplateQuality.TEMPLATE_QUALITY_FAKE
                     Exit Sub
-                Case 1
+                Case FingerprintTemplateQuality.TEMPLATE_QUALITY_BAD
                     h1.Image = imagenHuella.Image
                     hue1 = templateHuella.Buffer
                     Exit Sub
-                Case 2
+                Case FingerprintTemplateQuality.TEMPLATE_QUALITY_GOOD
                     h1.Image = imagenHuella.Image
                     hue1 = templateHuella.Buffer
             End Select
