@@ -179,7 +179,6 @@ Public Class Enrol
          ByVal parametro As Object,
                                                   ByVal para2 As String,
          ByVal obpara2 As Object) As Integer
-        Dim cnDestino As New MySqlConnection(My.Settings.ConecctionString)
         Dim cmd As MySqlCommand
         Dim cn As New MySqlConnection(My.Settings.ConecctionString)
         cmd = New MySqlCommand(sql, cn)

@@ -58,11 +58,6 @@ Public Class Reportes
             ' Reports made on the same day get the same file name.
             Dim da() As String = hoy.Split("/")
             Dim da3 As String = da(2) + "" + da(1) + "" + da(0)
-            Dim tiem As String
-            tiem = TimeOfDay.ToString("H':'mm':'ss")
-            Dim tie() As String = tiem.Split(":")
-            Dim tie1() As String = tie(2).Split(" ")
-            Dim ties As String = tie(0) + "" + tie(1) + "" + tie(0)
             Dim arc As String = "Reporte" + da3
             ' The text from the calendar is split on "/" and read as day/month/year. It is rebuilt
             ' as year-month-day for MySQL, so dd/MM/yyyy becomes yyyy-MM-dd.
@@ -126,7 +121,6 @@ Public Class Reportes
                 ' open reader until the loop ends. Connector/NET allows only one open reader per
                 ' connection.
                 While reader.Read
-                    Dim fecha4 As String = reader.GetValue(0)
                     ID = reader.GetValue(2)
                     fech = reader.GetValue(1)
                     hora_e = reader.GetValue(3)

@@ -40,9 +40,6 @@ Public Class sin_huella
                 cmd2.Parameters.AddWithValue("@id", id)
                 Dim lecs2 As MySqlDataReader = cmd2.ExecuteReader
                 If lecs2.Read Then
-                    Dim horae, horas As String
-                    horae = lecs2.Item("horae")
-                    horas = lecs2.Item("horas")
                     MsgBox("Hasta Pronto : " + id + " " + Nom + " Su hora de salida es " + horaact, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Correcto")
                     co4.Open()
                     Dim sql As String

@@ -150,10 +150,6 @@ Public Class Validacion
                     comando2su.Parameters.AddWithValue("@id", id)
                     Dim usuarios As MySqlDataReader = comando2su.ExecuteReader
                     If usuarios.Read Then
-                        Dim horaene As String
-                        Dim horasala As String
-                        horaene = usuarios("horae")
-                        horasala = usuarios("horas")
                         MsgBox("Hora Salida a Almuerzo : " + id + " " + nombre + " Su hora de salida almuerzo es " + fechah1, vbInformation, "Correcto")
                         conexme.Open()
                         Dim consulta1al As String
@@ -178,10 +174,6 @@ Public Class Validacion
                         comando2as.Parameters.AddWithValue("@id", id)
                         Dim usuarioas As MySqlDataReader = comando2as.ExecuteReader
                         If usuarioas.Read Then
-                            Dim horaens As String
-                            Dim horasalas As String
-                            horaens = usuarioas("horae")
-                            horasalas = usuarioas("horas")
                             MsgBox("Hora Entrada a Almuerzo : " + id + " " + nombre + " Su hora de entrada almuerzo es " + fechah1, vbInformation, "Correcto")
                             conexme.Open()
                             Dim consulta2al As String
@@ -204,10 +196,6 @@ Public Class Validacion
                         comando2al.Parameters.AddWithValue("@id", id)
                         Dim usuario2al As MySqlDataReader = comando2al.ExecuteReader
                         If usuario2al.Read Then
-                            Dim horaene As String
-                            Dim horasala As String
-                            horaene = usuario2al("horae")
-                            horasala = usuario2al("horas")
                             MsgBox("Hasta Pronto : " + id + " " + nombre + " Su hora de salida es " + fechah1, vbInformation, "Correcto")
                             conexme.Open()
                             Dim consulta3 As String
@@ -229,10 +217,6 @@ Public Class Validacion
                         comando2.Parameters.AddWithValue("@id", id)
                         Dim usuario2 As MySqlDataReader = comando2.ExecuteReader
                         If usuario2.Read Then
-                            Dim horaene As String
-                            Dim horasala As String
-                            horaene = usuario2("horae")
-                            horasala = usuario2("horas")
                             MsgBox("Ya estan todos los registros de hoy : " + id + " " + nombre, vbInformation, "Correcto")
                             nn = 2
                         End If
