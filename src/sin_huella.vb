@@ -1,21 +1,10 @@
 Imports MySql.Data.MySqlClient
 Public Class sin_huella
-    Dim fechaori, fechasp, fano, fmes, fdia, fechaf, hora
-
-    Public Sub New()
-        ' The date is taken when the form is created and again at each press, so every record
-        ' uses the day it is made. The quoted "/" stays a slash in every culture.
-        fechaori = DateTime.Now.ToString("yyyy'/'MM'/'dd")
-        fechasp = fechaori.split("/")
-        fano = fechasp(0)
-        fmes = fechasp(1)
-        fdia = fechasp(2)
-        ' Year, month and day are rejoined with hyphens, the form the fecha column is queried and
-        ' stored with.
-        fechaf = fano + "-" + fmes + "-" + fdia
-        hora = DateTime.Now.ToString("HH:mm:ss")
-        InitializeComponent()
-    End Sub
+    ''' <summary>
+    ''' The day of the current press, as the yyyy-MM-dd text the fecha column is queried and stored
+    ''' with.
+    ''' </summary>
+    Dim fechaf
 
     Private Sub button2_Click(sender As Object, e As EventArgs) Handles button2.Click
         ' Each connection is a separate instance, because an open reader keeps its connection busy

@@ -16,19 +16,10 @@ Public Class Validacion
     Dim des As New TripleDESCryptoServiceProvider
     Dim hashmd5 As New MD5CryptoServiceProvider
     ''' <summary>
-    ''' Computed when the form is created; fechaf is set again at each matched scan, so every row is
-    ''' keyed to the day of its scan. The "/" is quoted, so it stays a slash whatever the culture's
-    ''' date separator is, as the Split below expects.
+    ''' The day of the current scan, set at each matched scan as the yyyy-MM-dd text the fecha column
+    ''' is compared against.
     ''' </summary>
-    Dim fechaori = DateTime.Now.ToString("yyyy'/'MM'/'dd")
-    Dim fechasp = fechaori.split("/")
-    Dim fano = fechasp(0)
-    Dim fmes = fechasp(1)
-    Dim fdia = fechasp(2)
-    ''' <summary>
-    ''' Rebuilds the date with "-", giving the yyyy-MM-dd text the fecha column is compared against.
-    ''' </summary>
-    Dim fechaf = fano + "-" + fmes + "-" + fdia
+    Dim fechaf As String
     Dim hora = DateTime.Now.ToString("HH:mm:ss")
     Dim core As New FingerprintCore
     Dim imagenHuella As FingerprintRawImage
